@@ -310,7 +310,7 @@ Public Class Form_Monitor
         ' a negative stride to read rows upward, so the header at the front of the buffer is never
         ' read. For a 640-pixel-wide frame the stride is -2560, and the first row starts 2560
         ' bytes before the end of the buffer. This assumes 32 bits per pixel.
-        currentFrame_Img = New Bitmap(basic2.SourceWidth, basic2.SourceHeight, -4 * basic2.SourceWidth, Imaging.PixelFormat.Format32bppRgb, CType(CInt(Buffer) + (BuffSize - 4 * basic2.SourceWidth), IntPtr))
+        currentFrame_Img = New Bitmap(basic2.SourceWidth, basic2.SourceHeight, -4 * basic2.SourceWidth, Imaging.PixelFormat.Format32bppRgb, Buffer + (BuffSize - 4 * basic2.SourceWidth))
 
         ' The bitmap above reads the unmanaged buffer directly. This copy must be made before the
         ' buffer is freed. Saved PNGs get Pic_View's size, not the cell's.
@@ -599,6 +599,19 @@ Public Class Form_Monitor
             SetVideoWindow(FM, Pic_View)
         End If
 
+    End Sub
+
+    '//----------------------------------------------------------------------
+    '//【処理】Pic_MouseDown
+    '//【引数】オブジェクト名
+    '//----------------------------------------------------------------------
+    Private Sub Pic_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        ' The press point starts a drag in Pic_MouseMove; the cell is the one the popup menu acts on.
+        mouseDwonPoint = e.Location
+        mObject = sender
+        If sender.Tag <> Nothing Then                    'データがあるか？
+            sender.ContextMenuStrip = PopupMenu_Panel
+        End If
     End Sub
 
     '//----------------------------------------------------------------------

@@ -1,0 +1,114 @@
+' Test helpers: one WinForms thread for every test, and answers to the program's modal dialogs.
+Imports System.Threading
+Imports System.Runtime.ExceptionServices
+
+Public Module Ui
+    Private Pump As Control
+
+    ' Runs body on the one UI thread and rethrows what it threw.
+    Public Sub Run(ByVal body As Action)
+        SyncLock GetType(Ui)
+            If Pump Is Nothing Then
+                Dim ready As New ManualResetEvent(False)
+                Dim t As New Thread(Sub()
+                                        Pump = New Control()
+                                        Pump.CreateControl()
+                                        ready.Set()
+                                        Application.Run()
+                                    End Sub)
+                t.IsBackground = True
+                t.Start()
+                ready.WaitOne()
+            End If
+        End SyncLock
+        Dim err As Exception = Nothing
+        Pump.Invoke(Sub()
+                        Try
+                            body()
+                        Catch ex As Exception
+                            err = ex
+                        End Try
+                    End Sub)
+        If err IsNot Nothing Then ExceptionDispatchInfo.Capture(err).Throw()
+    End Sub
+
+    ' Pumps messages until done() holds or the seconds pass; returns done().
+    Public Function WaitFor(ByVal done As Func(Of Boolean), Optional ByVal seconds As Double = 10) As Boolean
+        Dim limit = DateTime.Now.AddSeconds(seconds)
+        While Not done() AndAlso DateTime.Now < limit
+            Application.DoEvents()
+            Thread.Sleep(20)
+        End While
+        Return done()
+    End Function
+
+    ' The main window as the program starts it, with the Monitor's own message answered by dialogs.
+    Public Function Start_Main() As SplicerDataExplorer.Form_Main
+        Dim main = SplicerDataExplorer.My.MyProject.Forms.Form_Main
+        main.Show()
+        Application.DoEvents()
+        Return main
+    End Function
+
+    ' Finds a control of type T (by name, when given) anywhere below parent.
+    Public Function Find(Of T As Control)(ByVal parent As Control, Optional ByVal name As String = Nothing) As T
+        For Each c As Control In parent.Controls
+            If TypeOf c Is T AndAlso (name Is Nothing OrElse c.Text = name) Then Return CType(c, T)
+            Dim inner = Find(Of T)(c, name)
+            If inner IsNot Nothing Then Return inner
+        Next
+        Return Nothing
+    End Function
+End Module
+
+' Answers each modal form the program shows (message boxes, dialogs, file dialogs) while it lives.
+Public Class Dialogs
+    Implements IDisposable
+    Public ReadOnly Seen As New List(Of String)
+    Private ReadOnly Reply As Func(Of Form, String, DialogResult)
+    Private ReadOnly Done As New HashSet(Of Form)
+    Private WithEvents Tick As New System.Windows.Forms.Timer With {.Interval = 100}
+
+    ' reply gets each modal form with its text and gives the result that closes it (None: leave it).
+    Public Sub New(Optional ByVal reply As Func(Of Form, String, DialogResult) = Nothing)
+        Me.Reply = If(reply, Function(f, s) DialogResult.OK)
+        Tick.Start()
+    End Sub
+
+    Private Sub Tick_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Tick.Tick
+        For Each f In Application.OpenForms.Cast(Of Form)().ToList()
+            If f.Modal AndAlso f.Visible AndAlso Not Done.Contains(f) Then
+                Dim field = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                Dim text = If(field Is Nothing, f.Text, CStr(field.GetValue(f)))
+                Seen.Add(text)
+                Dim r = Reply(f, text)
+                If r <> DialogResult.None Then
+                    Done.Add(f)
+                    f.DialogResult = r
+                End If
+            End If
+        Next
+    End Sub
+
+    ' Fills a file dialog's name box with path and presses its Open or Save button.
+    Public Shared Function File(ByVal f As Form, ByVal path As String) As DialogResult
+        Find(Of ComboBox)(f).Text = path
+        For Each b In {"&Open", "&Save", "Open", "Save"}
+            Dim button = Find(Of Button)(f, b)
+            If button IsNot Nothing Then
+                button.PerformClick()
+                Exit For
+            End If
+        Next
+        Return DialogResult.None
+    End Function
+
+    ' Whether any text seen so far contains part.
+    Public Function Saw(ByVal part As String) As Boolean
+        Return Seen.Any(Function(s) s IsNot Nothing AndAlso s.Contains(part))
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Tick.Dispose()
+    End Sub
+End Class
