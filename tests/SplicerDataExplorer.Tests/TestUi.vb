@@ -42,9 +42,16 @@ Public Module Ui
         Return done()
     End Function
 
+    ' The default instances of the UI thread (they are per thread).
+    Friend ReadOnly Property Forms As SplicerDataExplorer.My.MyProject.MyForms
+        Get
+            Return SplicerDataExplorer.My.MyProject.Forms
+        End Get
+    End Property
+
     ' The main window as the program starts it, with the Monitor's own message answered by dialogs.
     Public Function Start_Main() As SplicerDataExplorer.Form_Main
-        Dim main = SplicerDataExplorer.My.MyProject.Forms.Form_Main
+        Dim main = Forms.Form_Main
         main.Show()
         Application.DoEvents()
         Return main
@@ -58,6 +65,46 @@ Public Module Ui
             If inner IsNot Nothing Then Return inner
         Next
         Return Nothing
+    End Function
+End Module
+
+' The splicer's memory as the FSILib stand-in sees it: one file per address in FSILIB_DIR.
+Public Module Device
+    Public ReadOnly Property Folder As String
+        Get
+            Return Environment.GetEnvironmentVariable("FSILIB_DIR")
+        End Get
+    End Property
+
+    ' Empties the folder.
+    Public Sub Clear()
+        If Directory.Exists(Folder) Then Directory.Delete(Folder, True)
+        Directory.CreateDirectory(Folder)
+    End Sub
+
+    Public Sub Put(ByVal name As String, ByVal data As Byte())
+        File.WriteAllBytes(Path.Combine(Folder, name), data)
+    End Sub
+
+    ' Lines in code page 932, each ended by vbCrLf.
+    Public Sub Put_Text(ByVal name As String, ByVal ParamArray lines As String())
+        Put(name, Text.Encoding.GetEncoding(932).GetBytes(String.Join("", lines.Select(Function(l) l & vbCrLf))))
+    End Sub
+
+    ' A small PNG of one colour.
+    Public Function Png(ByVal color As Color) As Byte()
+        Using bmp As New Bitmap(8, 6), ms As New MemoryStream()
+            Using g = Graphics.FromImage(bmp)
+                g.Clear(color)
+            End Using
+            bmp.Save(ms, Imaging.ImageFormat.Png)
+            Return ms.ToArray()
+        End Using
+    End Function
+
+    Public Function Read(ByVal name As String) As String
+        Dim p = Path.Combine(Folder, name)
+        Return If(File.Exists(p), File.ReadAllText(p), "")
     End Function
 End Module
 
