@@ -1,7 +1,7 @@
 ' Stands for the fusion splicer on its USB serial port: a shell on a pseudo-terminal
 ' that answers the PC tool's commands and takes a program image by XMODEM.
 ' Usage: mono Splicer.exe [-model M] [-version V] [-prog N] [-boot] [-o FILE]
-'        [-usb N] [-product NAME] [-com PATH]; ends on SIGTERM or SIGINT.
+'        [-usb N] [-product NAME] [-com PATH] [-crc]; ends on SIGTERM or SIGINT.
 Imports System.Collections.Generic
 Imports System.IO
 Imports System.Runtime.InteropServices
@@ -23,7 +23,7 @@ Module Splicer
     Dim model As String = "S178A", ver As String = "1.00A01", prog As String = "1"
     Dim prompt As String = "SHELL>>", outFile As String
     ' state: 0 shell, 1 receiving blocks, 2 to 4 questions after EOT
-    Dim state As Integer, naks As Integer, nextBlk As Integer
+    Dim state As Integer, naks As Integer, nextBlk As Integer, ask As Byte = &H15
     Dim line As New StringBuilder, blk As New List(Of Byte), image As New MemoryStream
     Dim clock As New Diagnostics.Stopwatch
 
@@ -39,6 +39,7 @@ Module Splicer
                 Case "-usb" : i += 1 : usb = args(i)
                 Case "-product" : i += 1 : product = args(i)
                 Case "-com" : i += 1 : com = args(i)
+                Case "-crc" : ask = AscW("C"c) ' asks for XMODEM-CRC, so never sends NAK
             End Select
         Next
 
@@ -72,11 +73,11 @@ Module Splicer
                     Take(buf(i))
                 Next
             End If
-            ' Waiting for the first block: NAK once a second, give up after 20 s.
+            ' Waiting for the first block: NAK (or C) once a second, give up after 30 s.
             If naks > 0 AndAlso clock.ElapsedMilliseconds >= 1000 Then
                 naks -= 1
                 clock.Restart()
-                If naks = 0 Then state = 0 Else Send(New Byte() {&H15})
+                If naks = 0 Then state = 0 Else Send(New Byte() {ask})
             End If
         Loop
         For Each l In links
@@ -164,7 +165,7 @@ Module Splicer
             image.SetLength(0)
             blk.Clear()
             nextBlk = 1
-            naks = 20
+            naks = 30
             clock.Restart()
             state = 1
             Return

@@ -49,4 +49,25 @@ Public Class BuildTests
                    End Using
                End Sub)
     End Sub
+
+    <Fact>
+    Public Sub Install_takes_the_Monitor_port_and_gives_it_back()
+        Using s As New Splicer()
+            Ui.Run(Sub()
+                       Using d As New Dialogs()
+                           Dim main = Ui.Start_Main()
+                           Dim mon = Ui.Forms.Form_Monitor
+                           Assert.Equal(Splicer.Port, mon.Com_PCheck_Get())
+                           main.ToolButton_Install.PerformClick()
+                           ' The Monitor's check pauses, and Install connects on the port it was given.
+                           Assert.Equal("-1", mon.Com_PCheck_Get())
+                           Assert.Equal(-1, Ui.Forms.Form_Install.com_Port_Init())
+                           Assert.Equal(Splicer.Port, Ui.Forms.Form_Install.SerialPort1.PortName)
+                           main.ToolButton_Monitor.PerformClick()
+                           Assert.Equal(Splicer.Port, mon.Com_PCheck_Get())
+                           main.Close()
+                       End Using
+                   End Sub)
+        End Using
+    End Sub
 End Class

@@ -159,3 +159,31 @@ Public Class Dialogs
         Tick.Dispose()
     End Sub
 End Class
+
+' The splicer stand-in (out/Splicer.exe) on a pseudo-terminal, listed as /dev/ttyUSB9 and reachable as
+' COM3 in the working folder; it writes what it is sent to Image. Disposing it stops it.
+Public Class Splicer
+    Implements IDisposable
+    Public Const Port As String = "/dev/ttyUSB9"
+    Public ReadOnly Image As String = Path.Combine(Path.GetTempPath(), "splicer-image.bin")
+    Private ReadOnly Proc As Process
+
+    ' args: more options, e.g. "-model", "S153A", "-prog", "12345", "-boot", "-crc".
+    Public Sub New(ByVal ParamArray args As String())
+        File.Delete(Image)
+        Dim info As New ProcessStartInfo("mono", "Splicer.exe -usb 9 -com COM3 -o " & Image & " " & String.Join(" ", args))
+        info.UseShellExecute = False
+        info.RedirectStandardOutput = True
+        Proc = Process.Start(info)
+        Do
+            Dim line = Proc.StandardOutput.ReadLine()
+            If line Is Nothing Then Throw New InvalidOperationException("the splicer stand-in did not start")
+            If line.StartsWith("READY") Then Exit Do
+        Loop
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Process.Start("kill", CStr(Proc.Id)).WaitForExit()
+        Proc.WaitForExit()
+    End Sub
+End Class
