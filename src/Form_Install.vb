@@ -492,7 +492,7 @@ Public Class Form_Install
         Dim File_one_Block() As Byte
         Dim File_size As Integer
         Dim Send_No_Conunt As Integer
-        Dim Send_Data_Len As Integer
+        Dim Send_Data_Cnt As Integer
         Dim Error_Cnt As Integer
         Dim Check_Block() As Byte
         Dim File_Block_No() As Byte
@@ -559,14 +559,14 @@ Public Class Form_Install
         File_size = File_Byte.Length
 
         '総ブロック数の取得'
-        Send_Data_Len = 0
+        Send_Data_Cnt = 0
         File_block_Block = 1
         TextBox1.Text = Msg_Tbl(15)
         'ファイルデータの送信'
         Do Until (File_size <= 0)
 
             'ProgressBarを動かすため'
-            If (0 = Send_Data_Len Mod 100) Then
+            If (0 = Send_Data_Cnt Mod 100) Then
                 com_Progress_Up()
             End If
             'メッセージスタック'
@@ -574,7 +574,7 @@ Public Class Form_Install
 
             Send_No_Conunt = Math.Min(SEND_DATA_LEN, File_size)
             ReDim File_one_Block(Send_No_Conunt)
-            Array.Copy(File_Byte, (Send_Data_Len * SEND_DATA_LEN), File_one_Block, 0, Send_No_Conunt)
+            Array.Copy(File_Byte, (Send_Data_Cnt * SEND_DATA_LEN), File_one_Block, 0, Send_No_Conunt)
 
             SendCommand_Byte(0) = SEND_HED_DATA
 
@@ -628,7 +628,7 @@ Public Class Form_Install
                 Exit Function
             End If
 
-            Send_Data_Len = Send_Data_Len + 1
+            Send_Data_Cnt = Send_Data_Cnt + 1
             File_size = File_size - SEND_DATA_LEN
             'ブロック番号の最大が255だからブロック０にする'
             File_block_Block = IIf(File_block_Block >= &HFF, 0, (File_block_Block + 1))

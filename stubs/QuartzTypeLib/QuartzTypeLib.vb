@@ -67,6 +67,8 @@ Namespace QuartzTypeLib
 
     ' Empty COM base: instances are RCWs (ReleaseComObject accepts them), and a cast to a COM
     ' interface the class lacks goes through QueryInterface to the object its callback made.
+    ' Each instance calls GC.SuppressFinalize: when the AppDomain unloads, Mono may free the
+    ' callback object's CCW first, and the RCW's finalizer would then Release freed memory (SIGSEGV).
     <ComImport, Guid("7B1C4E52-3A0D-4F8E-9C61-2D5E8A4B9F13")>
     Public Class ComBase
     End Class
@@ -87,6 +89,9 @@ Namespace QuartzTypeLib
 
         Shared Sub New()
             ExtensibleClassFactory.RegisterObjectCreationCallback(AddressOf Make)
+        End Sub
+        Sub New()
+            GC.SuppressFinalize(Me)
         End Sub
         Private Shared Function Make(aggregator As IntPtr) As IntPtr
             Made = New Renderer
@@ -124,6 +129,7 @@ Namespace QuartzTypeLib
             ExtensibleClassFactory.RegisterObjectCreationCallback(AddressOf Create)
         End Sub
         Sub New(items As ArrayList)
+            GC.SuppressFinalize(Me)
             L = New ArrayList(items)
         End Sub
         Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
@@ -140,6 +146,7 @@ Namespace QuartzTypeLib
             ExtensibleClassFactory.RegisterObjectCreationCallback(AddressOf Create)
         End Sub
         Sub New(graph As ArrayList, r As Renderer)
+            GC.SuppressFinalize(Me)
             Me.Graph = graph
             Me.R = r
         End Sub
@@ -162,6 +169,7 @@ Namespace QuartzTypeLib
             ExtensibleClassFactory.RegisterObjectCreationCallback(AddressOf Create)
         End Sub
         Sub New(r As Renderer)
+            GC.SuppressFinalize(Me)
             Me.R = r
         End Sub
         Public ReadOnly Property Name As String Implements IFilterInfo.Name
@@ -184,6 +192,7 @@ Namespace QuartzTypeLib
             ExtensibleClassFactory.RegisterObjectCreationCallback(AddressOf Create)
         End Sub
         Sub New(r As Renderer)
+            GC.SuppressFinalize(Me)
             Me.R = r
         End Sub
         Public ReadOnly Property Name As String Implements IPinInfo.Name
@@ -229,7 +238,8 @@ Namespace QuartzTypeLib
             Return Img
         End Function
 
-        ' Without a connected renderer the graph has no IVideoWindow or IBasicVideo2 to forward to.
+        ' Without a connected renderer IBasicVideo2 has nothing to forward to; IVideoWindow calls
+        ' are kept and draw nothing (the clock only runs with a renderer).
         Private Sub Need()
             If Not Connected Then Throw New COMException("No video renderer.", &H80004002)
         End Sub
@@ -249,28 +259,23 @@ Namespace QuartzTypeLib
 
         Public Property WindowStyle As Integer Implements IVideoWindow.WindowStyle
             Get
-                Need()
                 Return Style
             End Get
             Set(value As Integer)
-                Need()
                 Style = value
             End Set
         End Property
 
         Public Property Owner As Integer Implements IVideoWindow.Owner
             Get
-                Need()
                 Return Own
             End Get
             Set(value As Integer)
-                Need()
                 Own = value
             End Set
         End Property
 
         Public Sub SetWindowPosition(Left As Integer, Top As Integer, Width As Integer, Height As Integer) Implements IVideoWindow.SetWindowPosition
-            Need()
             X = Left : Y = Top : W = Width : H = Height
             Dim c = Control.FromHandle(New IntPtr(Own))
             If c IsNot Nothing Then c.Invalidate()

@@ -123,6 +123,8 @@ Public Class Dialogs
     End Sub
 
     Private Sub Tick_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Tick.Tick
+        ' A dialog's default instance is shown again after it was answered and hidden.
+        Done.RemoveWhere(Function(x) Not x.Visible)
         For Each f In Application.OpenForms.Cast(Of Form)().ToList()
             If f.Modal AndAlso f.Visible AndAlso Not Done.Contains(f) Then
                 Dim field = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
@@ -139,7 +141,8 @@ Public Class Dialogs
 
     ' Fills a file dialog's name box with path and presses its Open or Save button.
     Public Shared Function File(ByVal f As Form, ByVal path As String) As DialogResult
-        Find(Of ComboBox)(f).Text = path
+        ' The name box is the editable one; the file type box is a drop-down list.
+        f.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle <> ComboBoxStyle.DropDownList).Text = path
         For Each b In {"&Open", "&Save", "Open", "Save"}
             Dim button = Find(Of Button)(f, b)
             If button IsNot Nothing Then
