@@ -18,7 +18,6 @@ Public Class SerialTests
                                               ElseIf Ui.Find(Of ComboBox)(f) IsNot Nothing Then
                                                   Return Dialogs.File(f, Bin)
                                               End If
-                                              Console.WriteLine("DLG " & f.GetType().Name & " | " & s.Split(ChrW(10))(0))
                                               Return DialogResult.OK
                                           End Function)
                        Dim main = Ui.Start_Main()
@@ -37,6 +36,9 @@ Public Class SerialTests
 
     <Fact>
     Public Sub Monitor_Start_finds_a_splicer_connected_later()
+        ' The splicer's video filter is installed (its camera picture).
+        Device.Clear()
+        Device.Put("camera.png", Device.Png(Color.Red))
         With_Main(Nothing, Sub(main, d)
                                Dim mon = Ui.Forms.Form_Monitor
                                mon.Button_G1.PerformClick()
@@ -48,6 +50,7 @@ Public Class SerialTests
                                    Assert.Equal("Stop", mon.Button_G1.Text)
                                End Using
                            End Sub)
+        Device.Clear()
     End Sub
 
     <Fact>

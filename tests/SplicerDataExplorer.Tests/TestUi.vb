@@ -143,6 +143,9 @@ Public Class Dialogs
     Public Shared Function File(ByVal f As Form, ByVal path As String) As DialogResult
         ' The name box is the editable one; the file type box is a drop-down list.
         f.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle <> ComboBoxStyle.DropDownList).Text = path
+        ' Shows path's folder: Mono's Open and Save otherwise show a message (unanswered during this tick) when the folder shown, from ~/.mono/mwf_config, is missing.
+        Dim view = f.Controls.Cast(Of Control)().First(Function(c) c.GetType().Name = "MWFFileView")
+        view.GetType().GetMethod("ChangeDirectory", {GetType(Object), GetType(String)}).Invoke(view, {Nothing, IO.Path.GetDirectoryName(path)})
         For Each b In {"&Open", "&Save", "Open", "Save"}
             Dim button = Find(Of Button)(f, b)
             If button IsNot Nothing Then
