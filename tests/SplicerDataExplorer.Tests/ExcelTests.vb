@@ -8,27 +8,16 @@ Public Class ExcelTests
     Private Const Mem_Head As String = "No.,Date,Splice Loss,Column1,end"
     Private Shared Target As String     ' the path the next file dialog gets
 
-    Private Shared Function Argb(ByVal img As Image) As Integer
-        Return CType(img, Bitmap).GetPixel(1, 1).ToArgb()
-    End Function
-
     ' Runs body with the main window; file dialogs get Target, other modal forms OK. Cleans up afterwards.
     Private Shared Sub With_Main(ByVal body As Action(Of SplicerDataExplorer.Form_Main, Dialogs))
         Device.Clear()
         Directory.CreateDirectory(Work)
-        Ui.Run(Sub()
-                   Using d As New Dialogs(Function(f, s) If(Ui.Find(Of ComboBox)(f) Is Nothing, DialogResult.OK, Dialogs.File(f, Target)))
-                       Try
-                           body(Ui.Start_Main(), d)
-                       Finally
-                           For Each m In Application.OpenForms.OfType(Of SplicerDataExplorer.Form_Main)().ToList()
-                               m.Close()
-                           Next
-                           Device.Clear()
-                           Directory.Delete(Work, True)
-                       End Try
-                   End Using
-               End Sub)
+        Try
+            Ui.With_Main(body, Function(f, s) If(Ui.Find(Of ComboBox)(f) Is Nothing, DialogResult.OK, Dialogs.File(f, Target)))
+        Finally
+            Device.Clear()
+            Directory.Delete(Work, True)
+        End Try
     End Sub
 
     ' Memory list with one record 7 and, when given, its X and Y pictures; then the Memory button.
@@ -84,7 +73,7 @@ Public Class ExcelTests
                       Assert.Equal(4, pic.ClientAnchor.Col1)
                       Assert.Equal(2, pic.ClientAnchor.Row1)
                       Using ms As New MemoryStream(pic.PictureData.Data), img As New Bitmap(ms)
-                          Assert.Equal(Color.Blue.ToArgb(), Argb(img))
+                          Assert.Equal(Color.Blue.ToArgb(), Ui.Argb(img))
                       End Using
                   End Sub)
     End Sub
@@ -106,8 +95,8 @@ Public Class ExcelTests
 
                       mem.Button1.PerformClick()
                       Assert.Equal({"2026/12/01", "0.02"}, Data_Column(mem))
-                      Assert.Equal(Color.Red.ToArgb(), Argb(mem.Pic_Stop_X.Image))
-                      Assert.Equal(Color.Blue.ToArgb(), Argb(mem.Pic_Stop_Y.Image))
+                      Assert.Equal(Color.Red.ToArgb(), Ui.Argb(mem.Pic_Stop_X.Image))
+                      Assert.Equal(Color.Blue.ToArgb(), Ui.Argb(mem.Pic_Stop_Y.Image))
                   End Sub)
     End Sub
 

@@ -1,24 +1,10 @@
 ' [fsilib] Jobs that reach the splicer's memory through the FSILib driver stand-in.
 Public Class FsiLibTests
 
-
-    Private Shared Function Color_Of(ByVal img As Image) As Integer
-        Return CType(img, Bitmap).GetPixel(1, 1).ToArgb()
-    End Function
-
     ' Runs body with a fresh device folder and the main window, which it closes afterwards.
     Private Shared Sub With_Main(ByVal body As Action(Of SplicerDataExplorer.Form_Main))
         Device.Clear()
-        Ui.Run(Sub()
-                   Using d As New Dialogs()
-                       Dim main = Ui.Start_Main()
-                       Try
-                           body(main)
-                       Finally
-                           main.Close()
-                       End Try
-                   End Using
-               End Sub)
+        Ui.With_Main(Sub(main, d) body(main))
     End Sub
 
     <Fact>
@@ -29,18 +15,18 @@ Public Class FsiLibTests
                       Device.Put("2101", Device.Png(Color.Red))
                       Device.Put("2102", Device.Png(Color.Blue))
                       main.ToolButton_Capture.PerformClick()
-                      Dim cap = Forms.Form_Capture
+                      Dim cap = Ui.Forms.Form_Capture
                       Assert.True(cap.Visible)
                       Assert.Equal(2, cap.DataGridView1.RowCount)
                       Assert.Equal("2026/12/01", cap.DataGridView2(1, 0).Value)
                       Assert.Equal("first", cap.DataGridView2(1, 9).Value)
-                      Assert.Equal(Color.Red.ToArgb(), Color_Of(cap.Pic_Stop_X.Image))
+                      Assert.Equal(Color.Red.ToArgb(), Ui.Argb(cap.Pic_Stop_X.Image))
                       Assert.Null(cap.Pic_Stop_Y.Image)
 
                       ' Another row: its details and its picture, a Y one.
                       cap.DataGridView1.CurrentCell = cap.DataGridView1(1, 1)
                       Assert.Equal("2026/12/02", cap.DataGridView2(1, 0).Value)
-                      Assert.Equal(Color.Blue.ToArgb(), Color_Of(cap.Pic_Stop_Y.Image))
+                      Assert.Equal(Color.Blue.ToArgb(), Ui.Argb(cap.Pic_Stop_Y.Image))
                       Assert.Null(cap.Pic_Stop_X.Image)
 
                       ' Nothing at 2300.
@@ -58,14 +44,14 @@ Public Class FsiLibTests
                       Device.Put("3105", Device.Png(Color.Red))
                       Device.Put("3205", Device.Png(Color.Blue))
                       main.ToolButton_Memory.PerformClick()
-                      Dim mem = Forms.Form_Memory_1
+                      Dim mem = Ui.Forms.Form_Memory_1
                       Assert.True(mem.Visible)
                       Assert.Equal(2, main.ToolCombo_Memory.Items.Count)
                       Assert.Equal(3, mem.DataGridView1.RowCount)
                       Assert.Equal("Fusion Program", mem.DataGridView1(0, 1).Value)
                       Assert.Equal("10", mem.DataGridView1(1, 1).Value)
-                      Assert.Equal(Color.Red.ToArgb(), Color_Of(mem.Pic_Stop_X.Image))
-                      Assert.Equal(Color.Blue.ToArgb(), Color_Of(mem.Pic_Stop_Y.Image))
+                      Assert.Equal(Color.Red.ToArgb(), Ui.Argb(mem.Pic_Stop_X.Image))
+                      Assert.Equal(Color.Blue.ToArgb(), Ui.Argb(mem.Pic_Stop_Y.Image))
 
                       ' A blank record number leaves both pictures empty.
                       main.ToolCombo_Memory.SelectedIndex = 1
@@ -78,7 +64,7 @@ Public Class FsiLibTests
     <Fact>
     Public Sub Monitor_keypad_and_send_reach_the_splicer()
         With_Main(Sub(main)
-                      Dim mon = Forms.Form_Monitor
+                      Dim mon = Ui.Forms.Form_Monitor
                       mon.Button5.PerformClick()
                       mon.Button9.PerformClick()
                       Assert.Equal("5" & vbLf & "9" & vbLf, Device.Read("keys"))
@@ -100,7 +86,7 @@ Public Class FsiLibTests
         With_Main(Sub(main)
                       Device.Put("video", Text.Encoding.ASCII.GetBytes("1"))
                       main.ToolButton_Install.PerformClick()
-                      Forms.Form_Install.Button2.PerformClick()
+                      Ui.Forms.Form_Install.Button2.PerformClick()
                       Assert.Equal("34" & vbLf, Device.Read("keys"))
                   End Sub)
     End Sub

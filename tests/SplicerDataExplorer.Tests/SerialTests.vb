@@ -11,23 +11,14 @@ Public Class SerialTests
     ' a file dialog Bin, every other modal form OK.
     Private Shared Sub With_Main(ByVal password As Func(Of String), ByVal body As Action(Of SplicerDataExplorer.Form_Main, Dialogs))
         File.WriteAllBytes(Bin, Firmware)
-        Ui.Run(Sub()
-                   Using d As New Dialogs(Function(f, s)
-                                              If TypeOf f Is SplicerDataExplorer.Dialog_Password Then
-                                                  CType(f, SplicerDataExplorer.Dialog_Password).TextBox1.Text = password()
-                                              ElseIf Ui.Find(Of ComboBox)(f) IsNot Nothing Then
-                                                  Return Dialogs.File(f, Bin)
-                                              End If
-                                              Return DialogResult.OK
-                                          End Function)
-                       Dim main = Ui.Start_Main()
-                       Try
-                           body(main, d)
-                       Finally
-                           main.Close()
-                       End Try
-                   End Using
-               End Sub)
+        Ui.With_Main(body, Function(f, s)
+                               If TypeOf f Is SplicerDataExplorer.Dialog_Password Then
+                                   CType(f, SplicerDataExplorer.Dialog_Password).TextBox1.Text = password()
+                               ElseIf Ui.Find(Of ComboBox)(f) IsNot Nothing Then
+                                   Return Dialogs.File(f, Bin)
+                               End If
+                               Return DialogResult.OK
+                           End Function)
     End Sub
 
     Private Shared Function Count(ByVal d As Dialogs, ByVal part As String) As Integer

@@ -57,6 +57,29 @@ Public Module Ui
         Return main
     End Function
 
+    ' Runs body on the UI thread with the main window as the program starts it and its modal forms
+    ' answered by reply (default OK); closes the window afterwards.
+    Public Sub With_Main(ByVal body As Action(Of SplicerDataExplorer.Form_Main, Dialogs), Optional ByVal reply As Func(Of Form, String, DialogResult) = Nothing)
+        Run(Sub()
+                Using d As New Dialogs(reply)
+                    Dim main = Start_Main()
+                    Try
+                        body(main, d)
+                    Finally
+                        ' The body may have started another one.
+                        For Each m In Application.OpenForms.OfType(Of SplicerDataExplorer.Form_Main)().ToList()
+                            m.Close()
+                        Next
+                    End Try
+                End Using
+            End Sub)
+    End Sub
+
+    ' The colour of an image's pixel (1, 1), as ARGB.
+    Public Function Argb(ByVal img As Image) As Integer
+        Return CType(img, Bitmap).GetPixel(1, 1).ToArgb()
+    End Function
+
     ' Finds a control of type T (by name, when given) anywhere below parent.
     Public Function Find(Of T As Control)(ByVal parent As Control, Optional ByVal name As String = Nothing) As T
         For Each c As Control In parent.Controls

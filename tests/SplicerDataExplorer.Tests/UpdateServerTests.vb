@@ -47,18 +47,11 @@ Public Class UpdateServerTests
     ' Runs body on the Install page with the splicer (model S178A: folder software/S178/) and the server.
     Private Shared Sub On_Install(ByVal body As Action(Of SplicerDataExplorer.Form_Install, Dialogs))
         Using server As New Server(), s As New Splicer()
-            Ui.Run(Sub()
-                       Using d As New Dialogs(AddressOf Answer)
-                           Dim main = Ui.Start_Main()
-                           main.ToolButton_Install.PerformClick()
-                           Try
-                               body(Ui.Forms.Form_Install, d)
-                           Finally
-                               main.Close()
-                           End Try
-                       End Using
-                   End Sub)
-            If body IsNot Nothing AndAlso File.Exists(s.Image) Then Installed = File.ReadAllBytes(s.Image)
+            Ui.With_Main(Sub(main, d)
+                             main.ToolButton_Install.PerformClick()
+                             body(Ui.Forms.Form_Install, d)
+                         End Sub, AddressOf Answer)
+            If File.Exists(s.Image) Then Installed = File.ReadAllBytes(s.Image)
         End Using
     End Sub
     Private Shared Installed As Byte()
@@ -132,11 +125,9 @@ Public Module Child
     End Sub
 
     Private Sub Click_Update()
-        Ui.Run(Sub()
-                   Dim d As New Dialogs()
-                   Dim main = Ui.Start_Main()
-                   main.ToolButton_Install.PerformClick()
-                   Ui.Forms.Form_Install.Button3.PerformClick()
-               End Sub)
+        Ui.With_Main(Sub(main, d)
+                         main.ToolButton_Install.PerformClick()
+                         Ui.Forms.Form_Install.Button3.PerformClick()
+                     End Sub)
     End Sub
 End Module
