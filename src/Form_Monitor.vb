@@ -341,7 +341,8 @@ Public Class Form_Monitor
     '//　　　　②-2.Copyメニュー処理
     '//----------------------------------------------------------------------
     Private Sub PopupMenu_Copy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem2.Click
-        System.Windows.Forms.Clipboard.SetImage(mObject.Image)
+        ' A clone: Mono's clipboard keeps the image itself, which Gcom_PicBox_Delete disposes.
+        System.Windows.Forms.Clipboard.SetImage(mObject.Image.Clone())
     End Sub
 
     '//----------------------------------------------------------------------
@@ -350,7 +351,7 @@ Public Class Form_Monitor
     '//----------------------------------------------------------------------
     Private Sub PopupMenu_Cut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem3.Click
 
-        System.Windows.Forms.Clipboard.SetImage(mObject.Image)
+        System.Windows.Forms.Clipboard.SetImage(mObject.Image.Clone())
         Gcom_PicBox_Delete(mObject)
 
     End Sub
