@@ -168,7 +168,13 @@ Public Class Dialogs
         f.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle <> ComboBoxStyle.DropDownList).Text = path
         ' Shows path's folder: Mono's Open and Save otherwise show a message (unanswered during this tick) when the folder shown, from ~/.mono/mwf_config, is missing.
         Dim view = f.Controls.Cast(Of Control)().First(Function(c) c.GetType().Name = "MWFFileView")
+        ' Mono's folder reader thread calls BeginInvoke on the view: let each end before the dialog closes, or it throws and ends the process.
+        Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Dim vfs = view.GetType().GetField("vfs", flags).GetValue(view)
+        Dim reader = vfs.GetType().GetField("worker", flags)
+        CType(reader.GetValue(vfs), Threading.Thread)?.Join(10000)
         view.GetType().GetMethod("ChangeDirectory", {GetType(Object), GetType(String)}).Invoke(view, {Nothing, IO.Path.GetDirectoryName(path)})
+        CType(reader.GetValue(vfs), Threading.Thread)?.Join(10000)
         For Each b In {"&Open", "&Save", "Open", "Save"}
             Dim button = Find(Of Button)(f, b)
             If button IsNot Nothing Then
