@@ -73,10 +73,10 @@ Module Splicer
                     Take(buf(i))
                 Next
             End If
-            ' Waiting for the first block: NAK (or C) once a second, give up after 30 s.
-            If naks > 0 AndAlso clock.ElapsedMilliseconds >= 1000 Then
+            ' Waiting for the first block: NAK (or C) 1 s after "dl", then every 10 s as XMODEM receivers do
+            ' (a NAK that crosses the first block would be taken for its answer); give up after 31 s.
+            If naks > 0 AndAlso clock.ElapsedMilliseconds >= 41000 - naks * 10000 Then
                 naks -= 1
-                clock.Restart()
                 If naks = 0 Then state = 0 Else Send(New Byte() {ask})
             End If
         Loop
@@ -165,7 +165,7 @@ Module Splicer
             image.SetLength(0)
             blk.Clear()
             nextBlk = 1
-            naks = 30
+            naks = 4
             clock.Restart()
             state = 1
             Return
