@@ -23,7 +23,7 @@ Module Splicer
     Dim model As String = "S178A", ver As String = "1.00A01", prog As String = "1"
     Dim prompt As String = "SHELL>>", outFile As String
     ' state: 0 shell, 1 receiving blocks, 2 to 4 questions after EOT
-    Dim state As Integer, naks As Integer, nextBlk As Integer, ask As Byte = &H15
+    Dim state As Integer, asking As Boolean, nextAsk As Long, nextBlk As Integer, ask As Byte = &H15
     Dim line As New StringBuilder, blk As New List(Of Byte), image As New MemoryStream
     Dim clock As New Diagnostics.Stopwatch
 
@@ -73,11 +73,12 @@ Module Splicer
                     Take(buf(i))
                 Next
             End If
-            ' Waiting for the first block: NAK (or C) 1 s after "dl", then every 10 s as XMODEM receivers do
-            ' (a NAK that crosses the first block would be taken for its answer); give up after 31 s.
-            If naks > 0 AndAlso clock.ElapsedMilliseconds >= 41000 - naks * 10000 Then
-                naks -= 1
-                If naks = 0 Then state = 0 Else Send(New Byte() {ask})
+            ' Waiting for the first block: NAK 1 s after "dl", then every 10 s as XMODEM receivers do (one that
+            ' crossed the first block would be taken for its answer); C once a second. Give up after 61 s.
+            If asking AndAlso clock.ElapsedMilliseconds >= nextAsk Then
+                nextAsk += If(ask = &H15, 10000, 1000)
+                asking = nextAsk <= 61000
+                If asking Then Send(New Byte() {ask}) Else state = 0
             End If
         Loop
         For Each l In links
@@ -114,7 +115,7 @@ Module Splicer
                     Send(vbCrLf & "Save programs (y/n)>>")
                     state = 2
                 ElseIf blk.Count > 0 OrElse b = 1 Then
-                    naks = 0
+                    asking = False
                     blk.Add(b)
                     If blk.Count = 132 Then Block()
                 End If
@@ -165,7 +166,8 @@ Module Splicer
             image.SetLength(0)
             blk.Clear()
             nextBlk = 1
-            naks = 4
+            asking = True
+            nextAsk = 1000
             clock.Restart()
             state = 1
             Return
