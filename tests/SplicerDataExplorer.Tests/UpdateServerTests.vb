@@ -109,7 +109,8 @@ Public Class UpdateServerTests
             Assert.True(child.WaitForExit(60000))
         End Using
         Assert.True(File.Exists(newer))
-        Assert.True(File.Exists(newer & ".started"))
+        ' The update runs on after the program has ended.
+        Assert.True(Ui.WaitFor(Function() File.Exists(newer & ".started"), 30))
     End Sub
 End Class
 
