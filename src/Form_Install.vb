@@ -717,6 +717,9 @@ Public Class Form_Install
         Return Return_Result
     End Function
 
+    ' Mono resets a hosted form's cursor on mouse leave; keep the wait cursor that marks a transfer.
+    Public Overrides Sub ResetCursor()
+    End Sub
 
     Public Sub com_File_Name_Set()
         Dim Res_Cnt As Integer

@@ -18,6 +18,8 @@ Public Class BuildTests
         Ui.With_Main(Sub(main, d)
                          main.ToolButton_Install.PerformClick()
                          Ui.Forms.Form_Install.Cursor = Cursors.WaitCursor
+                         ' The mouse leaves the page: Mono's window manager calls ResetCursor.
+                         Ui.Forms.Form_Install.ResetCursor()
                          main.ToolButton_Monitor.PerformClick()
                          Assert.True(Ui.Forms.Form_Install.Visible)
                          Assert.False(Ui.Forms.Form_Monitor.Visible)
