@@ -312,6 +312,11 @@ Public Class Form_Capture
             Next
         Next
 
+        ' No complete line: no record to show.
+        If DataGridView1.RowCount = 0 Then
+            Return result_flag
+        End If
+
         Dim slave_row_id As Integer
 
         '画面下部分の格子を作る(行数だけ表示)
@@ -329,7 +334,7 @@ Public Class Form_Capture
 
         '２行目を表示
         For i = 0 To DataGridView2.RowCount - 1
-            ' This requires at least one record row, because row 0 of DataGridView1 is read here.
+            ' Row 0 of DataGridView1, the first record, is shown.
             DataGridView2(1, i).Value = DataGridView1(i + 1, 0).Value
         Next
 
@@ -382,8 +387,9 @@ Public Class Form_Capture
             Exit Sub
         End If
 
-        Using m As New MemoryStream(buff)
-            img = Image.FromStream(m)
+        ' A copy: an image read from a stream needs the stream while it is used.
+        Using m As New MemoryStream(buff), src As Image = Image.FromStream(m)
+            img = New Bitmap(src)
         End Using
 
         ' Any flag containing "X" shows the picture in X. Every other value shows it in Y. Only

@@ -28,7 +28,7 @@ Public Class Form_Install
     '<ComPortナンバー>'
     Private Port_CNo As String
     Private Folder_Name As String
-    Private Type_Name As String
+    Private Type_Name As String = ""
     Private Serial_Name As String
     Private Serial_Dir As String
     Private Prog_Cnt As Integer
@@ -153,7 +153,7 @@ Public Class Form_Install
             End If
         End If
 
-        If (MsgBox(Msg_Tbl(0), MsgBoxStyle.YesNo Or MsgBoxStyle.Critical Or MsgBoxStyle.Question, "Information") = MsgBoxResult.No) Then
+        If (MsgBox(Msg_Tbl(0), MsgBoxStyle.YesNo Or MsgBoxStyle.Critical, "Information") = MsgBoxResult.No) Then
             Exit Sub
         End If
 
@@ -274,17 +274,20 @@ Public Class Form_Install
                 End If
 
                 'ポート接続'
-                If (Ver_Flag = False) Then
+                If (Ver_Flag = False) Or (SerialPort1.IsOpen = False) Then
                     File_Result = com_Port_Init()
                     If (File_Result = 0) Then
                         Exit Sub
                     End If
                 End If
                 Me.Cursor = Cursors.WaitCursor
-                'ファイルのインストール'
-                ComUsb_Download_File(temp_str)
-                SerialPort1.Close()
-                Me.Cursor = Cursors.Default
+                Try
+                    'ファイルのインストール'
+                    ComUsb_Download_File(temp_str)
+                Finally
+                    SerialPort1.Close()
+                    Me.Cursor = Cursors.Default
+                End Try
 
                 File.Delete(temp_str)
             Else
@@ -292,17 +295,20 @@ Public Class Form_Install
                 temp_str = TextBox2.Text
 
                 'ポート接続'
-                If (Ver_Flag = False) Then
+                If (Ver_Flag = False) Or (SerialPort1.IsOpen = False) Then
                     File_Result = com_Port_Init()
                     If (File_Result = 0) Then
                         Exit Sub
                     End If
                 End If
                 Me.Cursor = Cursors.WaitCursor
-                'ファイルのインストール'
-                ComUsb_Download_File(temp_str)
-                SerialPort1.Close()
-                Me.Cursor = Cursors.Default
+                Try
+                    'ファイルのインストール'
+                    ComUsb_Download_File(temp_str)
+                Finally
+                    SerialPort1.Close()
+                    Me.Cursor = Cursors.Default
+                End Try
             End If
         End If
 
@@ -380,8 +386,8 @@ Public Class Form_Install
                 SerialPort1.Write(vbCr)
                 System.Threading.Thread.Sleep(500)
 
-                ReDim Receive_Byte(80)
-                RC_Result = SerialPort1.Read(Receive_Byte, 0, SerialPort1.BytesToRead)
+                ReDim Receive_Byte(Math.Max(80, SerialPort1.BytesToRead))
+                RC_Result = SerialPort1.Read(Receive_Byte, 0, Math.Min(SerialPort1.BytesToRead, Receive_Byte.Length))
                 Response_String = New String(Receive_Byte)
 
                 RC_Result = Response_String.IndexOf("SHELL>>")
@@ -393,7 +399,7 @@ Public Class Form_Install
                         System.Threading.Thread.Sleep(500)
                         SerialPort1.Write(vbCr)
                         System.Threading.Thread.Sleep(500)
-                        RC_Result = SerialPort1.Read(Receive_Byte, 0, SerialPort1.BytesToRead)
+                        RC_Result = SerialPort1.Read(Receive_Byte, 0, Math.Min(SerialPort1.BytesToRead, Receive_Byte.Length))
                         Response_String = New String(Receive_Byte)
                         RC_Result = Response_String.IndexOf("SHELL>>")
                     End If
@@ -792,6 +798,7 @@ Public Class Form_Install
             Next temp_str
 
         Catch ex As Exception
+            MsgBox(Msg_Tbl(3), MsgBoxStyle.OkOnly Or MsgBoxStyle.Exclamation, "ERROR")
         End Try
 
     End Function
@@ -831,6 +838,7 @@ Public Class Form_Install
                 Return Result
             Else
                 Port_CNo = ""
+                SerialPort1.Close()
             End If
         End If
 
@@ -1023,7 +1031,7 @@ Public Class Form_Install
                (TextBox3.Text.Contains("A02")) Or _
                (TextBox3.Text.Contains("A03")) Then
                 '補正の場合で解決'
-                If (Serial_Dir <> NET_GET_DIR6) Then
+                If Not (Type_Name.Contains("S178LDF")) Then
                     Ver_Flag = True
                 End If
             Else
@@ -1041,7 +1049,9 @@ Public Class Form_Install
             End If
         End If
 
-        MsgBox(Msg_Tbl(0), MsgBoxStyle.OkOnly Or MsgBoxStyle.Exclamation, "Information")
+        If (MsgBox(Msg_Tbl(0), MsgBoxStyle.YesNo Or MsgBoxStyle.Exclamation, "Information") = MsgBoxResult.No) Then
+            Exit Sub
+        End If
 
         'ファイルリストから指定の作成'
         '<ファイルの選択、利用。カレントから＞'
@@ -1055,8 +1065,6 @@ Public Class Form_Install
             File_Result = DataGridView1.Rows.Add
             DataGridView1(0, File_Result).Value = File_Dialog.FileName
             TextBox2.Text = File_Dialog.FileName
-
-            MsgBox(Msg_Tbl(0), MsgBoxStyle.OkOnly Or MsgBoxStyle.Exclamation, "Information")
         End If
 
     End Sub

@@ -418,8 +418,9 @@ Public Class Form_Memory_1
         If rsize <= 0 Then
             Exit Sub
         Else
-            Using ms As New MemoryStream(Buff)
-                img = Image.FromStream(ms)
+            ' A copy: an image read from a stream needs the stream, and Buff is read into again.
+            Using ms As New MemoryStream(Buff), src As Image = Image.FromStream(ms)
+                img = New Bitmap(src)
             End Using
             Pic_Stop_X.SizeMode = PictureBoxSizeMode.StretchImage
             Pic_Stop_X.Image = img
@@ -436,8 +437,9 @@ Public Class Form_Memory_1
         If rsize <= 0 Then
             Exit Sub
         Else
-            Using ms As New MemoryStream(Buff)
-                img = Image.FromStream(ms)
+            ' A copy: an image read from a stream needs the stream, and Buff is read into again.
+            Using ms As New MemoryStream(Buff), src As Image = Image.FromStream(ms)
+                img = New Bitmap(src)
             End Using
             Pic_Stop_Y.SizeMode = PictureBoxSizeMode.StretchImage
             Pic_Stop_Y.Image = img

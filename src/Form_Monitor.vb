@@ -127,8 +127,8 @@ Public Class Form_Monitor
         leng = Len(TextBox1.Text)
         Dim bKey() As Byte = System.Text.Encoding.GetEncoding(65001).GetBytes(key)
         ' Empty text is skipped, which also keeps bKey(0) from indexing an empty array. The size
-        ' passed is the character count, which equals the UTF-8 byte count only for ASCII text.
-        If leng <> 0 Then FsiSetPara(bKey(0), 9000, leng)
+        ' passed is the UTF-8 byte count.
+        If leng <> 0 Then FsiSetPara(bKey(0), 9000, bKey.Length)
 
     End Sub
     Private Sub Button_G1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_G1.Click
@@ -314,7 +314,10 @@ Public Class Form_Monitor
 
         ' The bitmap above reads the unmanaged buffer directly. This copy must be made before the
         ' buffer is freed. Saved PNGs get Pic_View's size, not the cell's.
+        Dim old_Img As Image = sender.Image
         sender.Image = New Bitmap(currentFrame_Img, Pic_View.Size)
+        currentFrame_Img.Dispose()
+        If old_Img IsNot Nothing Then old_Img.Dispose()
 
         Marshal.FreeHGlobal(Buffer)
 
@@ -486,8 +489,8 @@ Public Class Form_Monitor
                     ' answered, and read again. The port is closed on either outcome.
                     SerialPort1.Write(vbCr)
                     Thread.Sleep(500)
-                    Dim rbuffer(80) As Char
-                    entry = SerialPort1.Read(rbuffer, 0, SerialPort1.BytesToRead)
+                    Dim rbuffer(Math.Max(80, SerialPort1.BytesToRead)) As Char
+                    entry = SerialPort1.Read(rbuffer, 0, Math.Min(SerialPort1.BytesToRead, rbuffer.Length))
 
                     Dim st As String = New String(rbuffer)               '[ 2 ]
                     rtnchk = st.IndexOf("SHELL>>")
@@ -499,7 +502,7 @@ Public Class Form_Monitor
                             Thread.Sleep(500)
                             SerialPort1.Write(vbCr)
                             Thread.Sleep(500)
-                            entry = SerialPort1.Read(rbuffer, 0, SerialPort1.BytesToRead)
+                            entry = SerialPort1.Read(rbuffer, 0, Math.Min(SerialPort1.BytesToRead, rbuffer.Length))
                             st = New String(rbuffer)               '[ 2 ]
                             rtnchk = st.IndexOf("SHELL>>")
                         End If

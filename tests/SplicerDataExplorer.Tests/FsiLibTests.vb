@@ -32,6 +32,9 @@ Public Class FsiLibTests
                       ' Nothing at 2300.
                       File.Delete(Path.Combine(Device.Folder, "2300"))
                       Assert.False(cap.Data_Set_Capture())
+                      ' One record without its line end: no record to show.
+                      Device.Put("2300", Text.Encoding.ASCII.GetBytes("3,2026/12/03,12,SM,SM,2,Good,X,25,1013,third"))
+                      Assert.False(cap.Data_Set_Capture())
                   End Sub)
     End Sub
 

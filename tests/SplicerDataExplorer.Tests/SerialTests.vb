@@ -108,6 +108,17 @@ Public Class SerialTests
                                               Assert.Equal(ins.ProgressBar.Maximum, ins.ProgressBar.Value)
                                               ' The file, its last block filled up with 0x1A.
                                               Assert.Equal(Firmware.Concat(Enumerable.Repeat(CByte(&H1A), 24)).ToArray(), File.ReadAllBytes(s.Image))
+
+                                              ' Start again: the port, closed after the first, is opened again.
+                                              d.Seen.Clear()
+                                              ins.Button1.PerformClick()
+                                              Assert.True(d.Saw("Update is completed."))
+
+                                              ' The file gone since it was chosen: the page is not left busy.
+                                              File.Delete(Bin)
+                                              Assert.Throws(Of FileNotFoundException)(Sub() ins.Button1.PerformClick())
+                                              Assert.False(ins.Check_MousePointer())
+                                              File.WriteAllBytes(Bin, Firmware)
                                           End Using
 
                                           ' No NAK: the error, no image.
@@ -128,6 +139,9 @@ Public Class SerialTests
             With_Main(Function() "00001", Sub(main, d)
                                               main.ToolButton_Install.PerformClick()
                                               Dim ins = Ui.Forms.Form_Install
+                                              ' No model to choose a server folder by.
+                                              ins.Button2.PerformClick()
+                                              Assert.True(d.Saw("unsupported machine type"))
                                               ins.Button4.PerformClick()
                                               Assert.Equal(Bin, ins.TextBox2.Text)
                                               Assert.Equal("", ins.TextBox3.Text)
