@@ -57,7 +57,7 @@ Public Class Form_Capture
     ''' </summary>
     Private Msg_Tbl() As String = {"Failed to save.", "Microsoft Excel is not installed."}
 
-    Private Sub Form_Default_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub Form_Capture_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         ' masterとなるDataGridView1の設定
         DataGridView1.AllowUserToAddRows = False
         DataGridView1.MultiSelect = False

@@ -99,7 +99,7 @@ Public Class Form_Install
 
     End Class
 
-    Private Sub Form_Default_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub Form_Install_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         DataGridView1.AllowUserToAddRows = False
         DataGridView1.MultiSelect = False
         DataGridView1.RowTemplate.HeaderCell = New myDataGridViewRowHeaderCell

@@ -114,7 +114,7 @@ Public Class Form_Monitor
         'Directshow
         FM.Stop()
     End Sub
-    Private Sub Form_View_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyUp
+    Private Sub Form_Monitor_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyUp
         If e.KeyCode = Keys.F1 Then
         End If
     End Sub
