@@ -8,7 +8,7 @@ Public Class Form_Install
 
     '<上書きモジュール>'
     Private Const SEND_DATA_LEN As Integer = 128
-    Private Const PROGRASS_MAX As Integer = 205
+    Private Const PROGRESS_MAX As Integer = 205
     Private Const SEND_HED_DATA As Byte = 1
 
     '<ファイル名フルパス>'
@@ -104,7 +104,7 @@ Public Class Form_Install
         DataGridView1.MultiSelect = False
         DataGridView1.RowTemplate.HeaderCell = New myDataGridViewRowHeaderCell
         ProgressBar.Minimum = 0
-        ProgressBar.Maximum = PROGRASS_MAX
+        ProgressBar.Maximum = PROGRESS_MAX
         BackgroundWorker1.WorkerReportsProgress = True
         BackgroundWorker1.WorkerSupportsCancellation = True
     End Sub
@@ -341,7 +341,7 @@ Public Class Form_Install
 
     Private Sub com_Progress_Up()
         '<ダウンロード中のプログレスバーの更新>'
-        If (Prog_Cnt < PROGRASS_MAX) Then
+        If (Prog_Cnt < PROGRESS_MAX) Then
             Prog_Cnt += 1
         End If
         'ProgressBarを動かすため'
@@ -497,7 +497,7 @@ Public Class Form_Install
         Dim File_block_Block As Integer
         Dim File_one_Block() As Byte
         Dim File_size As Integer
-        Dim Send_No_Conunt As Integer
+        Dim Send_No_Count As Integer
         Dim Send_Data_Cnt As Integer
         Dim Error_Cnt As Integer
         Dim Check_Block() As Byte
@@ -578,9 +578,9 @@ Public Class Form_Install
             'メッセージスタック'
             My.Application.DoEvents()
 
-            Send_No_Conunt = Math.Min(SEND_DATA_LEN, File_size)
-            ReDim File_one_Block(Send_No_Conunt)
-            Array.Copy(File_Byte, (Send_Data_Cnt * SEND_DATA_LEN), File_one_Block, 0, Send_No_Conunt)
+            Send_No_Count = Math.Min(SEND_DATA_LEN, File_size)
+            ReDim File_one_Block(Send_No_Count)
+            Array.Copy(File_Byte, (Send_Data_Cnt * SEND_DATA_LEN), File_one_Block, 0, Send_No_Count)
 
             SendCommand_Byte(0) = SEND_HED_DATA
 
@@ -593,11 +593,11 @@ Public Class Form_Install
             '送信データのデータを格納する'
             '送信データの最後を0X1Aで埋める'
 
-            If (SEND_DATA_LEN <> Send_No_Conunt) Then
-                RC_Result = SEND_DATA_LEN - Send_No_Conunt
+            If (SEND_DATA_LEN <> Send_No_Count) Then
+                RC_Result = SEND_DATA_LEN - Send_No_Count
                 ReDim Send_CheckSum_Block(SEND_DATA_LEN)
-                Array.Copy(File_one_Block, 0, Send_CheckSum_Block, 0, Send_No_Conunt)
-                For Error_Cnt = Send_No_Conunt To SEND_DATA_LEN
+                Array.Copy(File_one_Block, 0, Send_CheckSum_Block, 0, Send_No_Count)
+                For Error_Cnt = Send_No_Count To SEND_DATA_LEN
                     Send_CheckSum_Block(Error_Cnt) = &H1A
                 Next
 
@@ -605,8 +605,8 @@ Public Class Form_Install
                 Check_Block(0) = CByte("&H" & ComUsb_CheckSum(Send_CheckSum_Block, SEND_DATA_LEN))
                 Array.Copy(Send_CheckSum_Block, 0, Send_One_Block, 3, SEND_DATA_LEN)
             Else
-                Check_Block(0) = CByte("&H" & ComUsb_CheckSum(File_one_Block, Send_No_Conunt))
-                Array.Copy(File_one_Block, 0, Send_One_Block, 3, Send_No_Conunt)
+                Check_Block(0) = CByte("&H" & ComUsb_CheckSum(File_one_Block, Send_No_Count))
+                Array.Copy(File_one_Block, 0, Send_One_Block, 3, Send_No_Count)
 
             End If
             Array.Copy(Check_Block, 0, Send_One_Block, 131, 1)
@@ -699,7 +699,7 @@ Public Class Form_Install
                     Msg_Tbl(10), MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly, "ERROR")
             Exit Function
         Else
-            BackgroundWorker1.ReportProgress(PROGRASS_MAX)
+            BackgroundWorker1.ReportProgress(PROGRESS_MAX)
             My.Application.DoEvents()
             MsgBox(Msg_Tbl(4), MsgBoxStyle.OkOnly Or MsgBoxStyle.Exclamation, "Information")
             'リセット'

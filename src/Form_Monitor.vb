@@ -36,7 +36,7 @@ Public Class Form_Monitor
     Private VW As QuartzTypeLib.IVideoWindow        'ビデオウィンドウインターフェイス
     Private Video_s As Integer = 0
 
-    Private mouseDwonPoint As Point = Point.Empty
+    Private mouseDownPoint As Point = Point.Empty
     ''' <summary>
     ''' Entries are used by index (0 Stop, 1 Start, 2 save failure, 3 and 4 connect failure, 5 LCD
     ''' caution, 7 Maximize), so reordering them shows the wrong text.
@@ -611,7 +611,7 @@ Public Class Form_Monitor
     '//----------------------------------------------------------------------
     Private Sub Pic_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
         ' The press point starts a drag in Pic_MouseMove; the cell is the one the popup menu acts on.
-        mouseDwonPoint = e.Location
+        mouseDownPoint = e.Location
         mObject = sender
         If sender.Tag <> Nothing Then                    'データがあるか？
             sender.ContextMenuStrip = PopupMenu_Panel
@@ -647,9 +647,9 @@ Public Class Form_Monitor
         , Pic_Stop_23.MouseMove _
         , Pic_Stop_24.MouseMove
 
-        If Me.mouseDwonPoint.IsEmpty = False Then
+        If Me.mouseDownPoint.IsEmpty = False Then
             Dim dragRect As Rectangle = _
-                New Rectangle(CInt(mouseDwonPoint.X - SystemInformation.DragSize.Width / 2), CInt(mouseDwonPoint.Y - SystemInformation.DragSize.Height / 2), _
+                New Rectangle(CInt(mouseDownPoint.X - SystemInformation.DragSize.Width / 2), CInt(mouseDownPoint.Y - SystemInformation.DragSize.Height / 2), _
                 SystemInformation.DragSize.Width, SystemInformation.DragSize.Height)
 
             ' A drag starts only after the pointer leaves a DragSize box centred on the press
@@ -660,7 +660,7 @@ Public Class Form_Monitor
                 If sender.tag <> Nothing Then                    'データがあるか？
                     sender.DoDragDrop(sender.Image, DragDropEffects.Copy)
 
-                    mouseDwonPoint = Point.Empty
+                    mouseDownPoint = Point.Empty
                 End If
             End If
         End If
@@ -713,12 +713,12 @@ Public Class Form_Monitor
                 ' holding a capture, and it becomes the default file name on save.
                 sender.Tag = String.Format("{0:D4}{1:D2}{2:D2}{3:D2}{4:D2}{5:D2}{6:D3}", _
                         time1.Year, time1.Month, time1.Day, time1.Hour, time1.Minute, time1.Second, time1.Millisecond)
-                mouseDwonPoint = Point.Empty
+                mouseDownPoint = Point.Empty
 
             Case System.Windows.Forms.MouseButtons.Right        'ポップアップメニュー
 
                 ' A right click only cancels a pending drag.
-                mouseDwonPoint = Point.Empty
+                mouseDownPoint = Point.Empty
 
         End Select
 
