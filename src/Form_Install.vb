@@ -370,14 +370,14 @@ Public Class Form_Install
     Private Function ComUsb_Port() As Integer
         Dim WK_Result As Integer = 0
         Dim RC_Result As Integer
-        Dim Error_cnt As Integer
+        Dim Port_No As Integer
         Dim Response_String As String
         Dim Receive_Byte() As Char
 
         Try
             '<USB Port番号のスキャン>'
-            For Error_cnt = 1 To 30
-                SerialPort1.PortName = "COM" & Error_cnt
+            For Port_No = 1 To 30
+                SerialPort1.PortName = "COM" & Port_No
                 '<USBポートオープン>'
                 If (ComUsb_Port_Open() = False) Then
                     Continue For
@@ -731,17 +731,17 @@ Public Class Form_Install
         Dim Res_Cnt As Integer
         Dim Res_Str() As String
         Dim Res_string As String = ""
-        Dim request11 As System.Net.WebRequest
+        Dim request As System.Net.WebRequest
         Dim temp_str As String
 
-        request11 = WebRequest.Create(Serial_Dir)
-        request11.Credentials = New NetworkCredential("anonymous", "anonymous")
+        request = WebRequest.Create(Serial_Dir)
+        request.Credentials = New NetworkCredential("anonymous", "anonymous")
 
         Try
-            request11.Method = WebRequestMethods.Ftp.ListDirectory
-            request11.Timeout = 10000
+            request.Method = WebRequestMethods.Ftp.ListDirectory
+            request.Timeout = 10000
 
-            Using response As System.Net.WebResponse = request11.GetResponse()
+            Using response As System.Net.WebResponse = request.GetResponse()
                 Using reader As New IO.StreamReader(response.GetResponseStream())
                     Res_string = reader.ReadToEnd()
                 End Using
@@ -765,22 +765,22 @@ Public Class Form_Install
 
     Private Function com_Up_Ver_Get() As String
         Dim Res_string As String = ""
-        Dim request11 As System.Net.WebRequest
+        Dim request As System.Net.WebRequest
         Dim Res_Str() As String
         Dim temp_str As String
         Dim WK_str As String
 
-        request11 = WebRequest.Create(NET_GET_DIR)
+        request = WebRequest.Create(NET_GET_DIR)
         com_Up_Ver_Get = ""
 
 
-        request11.Credentials = New NetworkCredential("anonymous", "anonymous")
+        request.Credentials = New NetworkCredential("anonymous", "anonymous")
 
         Try
-            request11.Method = WebRequestMethods.Ftp.ListDirectory
-            request11.Timeout = 10000
+            request.Method = WebRequestMethods.Ftp.ListDirectory
+            request.Timeout = 10000
 
-            Using response As System.Net.WebResponse = request11.GetResponse()
+            Using response As System.Net.WebResponse = request.GetResponse()
                 Using reader As New IO.StreamReader(response.GetResponseStream())
                     Res_string = reader.ReadToEnd()
                 End Using
