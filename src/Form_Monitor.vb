@@ -20,9 +20,9 @@ Public Class Form_Monitor
     Private Second As Integer = 0             'タイマーに使われます
     Private TimerThread As Thread
     ''' <summary>
-    ''' Npic counts down the seconds since the stored port was last listed, starting from 3.
+    ''' Port_Live_Sec counts down the seconds since the stored port was last listed, starting from 3.
     ''' </summary>
-    Private Npic As Integer = 0
+    Private Port_Live_Sec As Integer = 0
     ''' <summary>
     ''' Comp is 1 once a splicer port has been found.
     ''' </summary>
@@ -106,9 +106,9 @@ Public Class Form_Monitor
     Private Sub Form_Monitor_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
 
         ' DoWork loops forever on a foreground thread, so without this abort the process would
-        ' keep running after the form closes. The wait that follows lasts Npic seconds, at most 3.
+        ' keep running after the form closes. The wait that follows lasts Port_Live_Sec seconds, at most 3.
         TimerThread.Abort()
-        If 0 < Npic Then Thread.Sleep(Npic * 1000)
+        If 0 < Port_Live_Sec Then Thread.Sleep(Port_Live_Sec * 1000)
         FsiSetKey(34)
 
         'Directshow
@@ -550,12 +550,12 @@ Public Class Form_Monitor
                 Dim rbuffer(50) As Char
                 SerialPort1.Read(rbuffer, 0, SerialPort1.BytesToRead)
                 SerialPort1.Close()
-                Npic = 4
+                Port_Live_Sec = 4
             End If
         Next
-        ' Each pass that finds the stored port sets Npic to 4 and drops it at once to 3. Once the
+        ' Each pass that finds the stored port sets Port_Live_Sec to 4 and drops it at once to 3. Once the
         ' port is gone, it falls by one per pass and reaches 0 after three seconds.
-        If 0 < Npic Then Npic = Npic - 1
+        If 0 < Port_Live_Sec Then Port_Live_Sec = Port_Live_Sec - 1
 
         fsi_flag = FsiGetVideoStatus()
 

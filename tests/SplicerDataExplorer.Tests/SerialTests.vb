@@ -46,12 +46,12 @@ Public Class SerialTests
 
     <Fact>
     Public Sub Monitor_checks_the_port_each_second_while_it_is_listed()
-        Dim npic = GetType(SplicerDataExplorer.Form_Monitor).GetField("Npic", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Dim portLive = GetType(SplicerDataExplorer.Form_Monitor).GetField("Port_Live_Sec", BindingFlags.NonPublic Or BindingFlags.Instance)
         Dim s As New Splicer()
         Try
             With_Main(Nothing, Sub(main, d)
-                                   Dim n = Function() CInt(npic.GetValue(Ui.Forms.Form_Monitor))
-                                   ' Each check that reaches the port (CHVUC) sets Npic to 3; a pass without it lowers it by one.
+                                   Dim n = Function() CInt(portLive.GetValue(Ui.Forms.Form_Monitor))
+                                   ' Each check that reaches the port (CHVUC) sets Port_Live_Sec to 3; a pass without it lowers it by one.
                                    Assert.True(Ui.WaitFor(Function() n() = 3, 3))
                                    Assert.False(Ui.WaitFor(Function() n() < 3, 4))
                                    s.Dispose()
