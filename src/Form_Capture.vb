@@ -204,7 +204,6 @@ Public Class Form_Capture
         Dim index As Integer = e.RowIndex + 1
         Dim x As Integer = e.RowBounds.Location.X
         Dim y As Integer = e.RowBounds.Location.Y
-        Dim w As Integer = sender.RowHeadersWidth
 
         ' X 位置を修正
         x = x + IIf(index < 10, 10, 7)
@@ -317,8 +316,6 @@ Public Class Form_Capture
             Return result_flag
         End If
 
-        Dim slave_row_id As Integer
-
         '画面下部分の格子を作る(行数だけ表示)
         DataGridView2.Rows.Clear()
         DataGridView2.CurrentCell = Nothing
@@ -327,7 +324,7 @@ Public Class Form_Capture
         ' The trailing "" in Cap_Name_Tbl ends this loop, giving 10 detail rows. Without it the
         ' index runs past the array.
         While Cap_Name_Tbl(i) <> ""
-            slave_row_id = DataGridView2.Rows.Add()
+            DataGridView2.Rows.Add()
             DataGridView2(0, i).Value = Cap_Name_Tbl(i)
             i = i + 1
         End While

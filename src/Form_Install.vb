@@ -94,7 +94,7 @@ Public Class Form_Install
                 graphics, clipBounds, cellBounds, rowIndex, _
                 cellState, value, formattedValue, errorText, _
                 cellStyle, advancedBorderStyle, _
-                (CType((paintParts And (Not DataGridViewPaintParts.ContentBackground)), DataGridViewPaintParts)))
+                paintParts And Not DataGridViewPaintParts.ContentBackground)
         End Sub
 
     End Class
@@ -185,7 +185,6 @@ Public Class Form_Install
         Dim Res_Str1() As String
         Dim temp_str As String
         Dim DIR_STR As String
-        Dim File_STR As String
         Dim up_ver As Version = Nothing
 
 
@@ -436,7 +435,7 @@ Public Class Form_Install
         Dim Check_Short As Short = 0
 
         For Check_Cnt = 0 To check_len - 1
-            Check_Short = CType(Check_Short + check_data(Check_Cnt), Short)
+            Check_Short = Check_Short + check_data(Check_Cnt)
         Next
         If (check_len <> SEND_DATA_LEN) Then
             For Check_Cnt = 0 To SEND_DATA_LEN - check_len - 1
@@ -457,7 +456,6 @@ Public Class Form_Install
         Dim Looking_Count As Integer
         Dim Analyze_String As String
         Dim Receive_Byte() As Char
-        Dim Receive_Len As Integer
 
         '<FTHファイル転送時 実行部>'
         ReDim Receive_Byte(2000)
@@ -470,7 +468,7 @@ Public Class Form_Install
             'メッセージスタック'
             My.Application.DoEvents()
 
-            Receive_Len = SerialPort1.Read(Receive_Byte, 0, SerialPort1.BytesToRead)
+            SerialPort1.Read(Receive_Byte, 0, SerialPort1.BytesToRead)
             Analyze_String = New String(Receive_Byte)
             If (True = Analyze_String.Contains(check_name)) Then
                 Exit For
@@ -486,14 +484,12 @@ Public Class Form_Install
 
     Private Function ComUsb_Download_File(ByVal file_name As String) As Boolean
         Dim SendCommand_Byte() As Byte
-        Dim Send_Byte() As Byte
         Dim WK_Result As Boolean = False
         Dim RC_Result As Integer
         Dim Command_String As String
         Dim Receive_Byte() As Byte
         Dim Receive_Len As Integer
         Dim File_Byte() As Byte
-        Dim File_blocks As Integer
         Dim File_block_Block As Integer
         Dim File_one_Block() As Byte
         Dim File_size As Integer
@@ -584,7 +580,7 @@ Public Class Form_Install
 
             SendCommand_Byte(0) = SEND_HED_DATA
 
-            SendCommand_Byte(1) = CByte("&H" & File_block_Block.ToString("X"))
+            SendCommand_Byte(1) = CByte(File_block_Block)
             SendCommand_Byte(2) = Not (SendCommand_Byte(1))
 
             ReDim Send_One_Block(SEND_DATA_LEN + 4)
@@ -594,7 +590,6 @@ Public Class Form_Install
             '送信データの最後を0X1Aで埋める'
 
             If (SEND_DATA_LEN <> Send_No_Count) Then
-                RC_Result = SEND_DATA_LEN - Send_No_Count
                 ReDim Send_CheckSum_Block(SEND_DATA_LEN)
                 Array.Copy(File_one_Block, 0, Send_CheckSum_Block, 0, Send_No_Count)
                 For Error_Cnt = Send_No_Count To SEND_DATA_LEN
@@ -716,11 +711,7 @@ Public Class Form_Install
     End Function
 
     Public Function Check_MousePointer() As Boolean
-        Dim Return_Result As Boolean = False
-
-        Return_Result = IIf(Me.Cursor = Cursors.WaitCursor, True, False)
-
-        Return Return_Result
+        Return Me.Cursor = Cursors.WaitCursor
     End Function
 
     ' Mono resets a hosted form's cursor on mouse leave; keep the wait cursor that marks a transfer.
@@ -768,7 +759,6 @@ Public Class Form_Install
         Dim request As System.Net.WebRequest
         Dim Res_Str() As String
         Dim temp_str As String
-        Dim WK_str As String
 
         request = WebRequest.Create(NET_GET_DIR)
         com_Up_Ver_Get = ""
@@ -820,8 +810,6 @@ Public Class Form_Install
     End Function
 
     Public Sub com_Port_set(ByVal portStr As String)
-        Dim Result As Integer
-
         Port_CNo = portStr
 
     End Sub
@@ -901,13 +889,11 @@ Public Class Form_Install
     Public Function com_Ver_Get() As Boolean
         Dim Result As Boolean = False
         Dim Receive_Byte() As Char
-        Dim RC_Result As Integer
         Dim Response_String As String
 
         Dim ver_arry() As String
         Dim ver_arry2() As String
 
-        Dim Prog_comnd_str As String
         Dim Prog_no As Integer
 
 
@@ -919,14 +905,14 @@ Public Class Form_Install
         SerialPort1.Write("r")
         SerialPort1.Write(vbCr)
         System.Threading.Thread.Sleep(100)
-        RC_Result = SerialPort1.Read(Receive_Byte, 0, SerialPort1.BytesToRead)
+        SerialPort1.Read(Receive_Byte, 0, SerialPort1.BytesToRead)
 
 
         SerialPort1.Write("V")
         SerialPort1.Write("G")
         SerialPort1.Write(vbCr)
         System.Threading.Thread.Sleep(100)
-        RC_Result = SerialPort1.Read(Receive_Byte, 0, SerialPort1.BytesToRead)
+        SerialPort1.Read(Receive_Byte, 0, SerialPort1.BytesToRead)
 
         Response_String = New String(Receive_Byte)
 
@@ -965,7 +951,7 @@ Public Class Form_Install
 
         System.Threading.Thread.Sleep(100)
 
-        RC_Result = SerialPort1.Read(Receive_Byte, 0, SerialPort1.BytesToRead)
+        SerialPort1.Read(Receive_Byte, 0, SerialPort1.BytesToRead)
         Response_String = New String(Receive_Byte)
 
 
@@ -978,7 +964,7 @@ Public Class Form_Install
         SerialPort1.Write(vbCr)
 
         System.Threading.Thread.Sleep(100)
-        RC_Result = SerialPort1.Read(Receive_Byte, 0, SerialPort1.BytesToRead)
+        SerialPort1.Read(Receive_Byte, 0, SerialPort1.BytesToRead)
 
 
         If ((UBound(ver_arry) >= 2) AndAlso (UBound(ver_arry2) >= 6)) Then
@@ -1000,8 +986,6 @@ Public Class Form_Install
         Dim File_Result As Integer
 
         Dim File_Dialog As System.Windows.Forms.OpenFileDialog
-
-        Dim File_STR As String
 
         '演算中のためのリターン'
         If Me.Cursor = Cursors.WaitCursor Then

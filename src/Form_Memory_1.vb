@@ -93,10 +93,8 @@ Public Class Form_Memory_1
             Dim ms As String
 
             Try
-                Dim Data(155, 1) As Object
-
                 '--- Cellオブジェクトの取得 ---
-                Dim cls As Excel.Range = CType(Sht, Excel.Worksheet).Cells
+                Dim cls As Excel.Range = Sht.Cells
 
                 '---- シートのセルオブジェクトの取得 ---
                 Dim CellRange As Excel.Range
@@ -237,7 +235,7 @@ Public Class Form_Memory_1
                 Dim Data(155, 3) As Object
 
                 '--- Cellオブジェクトの取得 ---
-                Dim cls As Excel.Range = CType(Sht, Excel.Worksheet).Cells
+                Dim cls As Excel.Range = Sht.Cells
 
                 '---- シートのセルオブジェクトの取得 ---
                 Dim CellRange As Excel.Range
@@ -319,14 +317,12 @@ Public Class Form_Memory_1
 
     Private Sub DataGridView1_RowPostPaint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewRowPostPaintEventArgs)
 
-        Dim headerWidth As Integer
         Dim indexNo As Integer = e.RowIndex + 1
         Dim px As Integer
         Dim py As Integer
 
         px = e.RowBounds.Location.X
         py = e.RowBounds.Location.Y
-        headerWidth = sender.RowHeadersWidth
         ' Row numbers are 1-based. Single digits shift 10 pixels and larger numbers 7, so the text
         ' sits near the header centre.
         px += IIf(indexNo < 10, 10, 7)

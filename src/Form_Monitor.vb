@@ -134,11 +134,8 @@ Public Class Form_Monitor
     Private Sub Button_G1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_G1.Click
         If Button_G1.BackColor = Color.LightSkyBlue Then
             If Comp = 0 Then
-                Dim ret As Integer
-                ' The Boolean result is stored in an Integer, where True becomes -1 and False
-                ' becomes 0. So 0 means the splicer was not found.
-                ret = Com_Picture_init()
-                If ret = 0 Then Exit Sub
+                ' False means the splicer was not found.
+                If Com_Picture_init() = False Then Exit Sub
             End If
             Button_G1.BackColor = Color.NavajoWhite                      'Pause Button
             Button_G1.Text = Msg_Tbl(0)
@@ -202,11 +199,10 @@ Public Class Form_Monitor
         , Button6.Click, Button7.Click _
         , Button8.Click, Button9.Click
         Dim btn As Button
-        Dim key As Integer
         btn = sender
         ' Each keypad button's Tag holds its key code as text, "1" to "9", which is converted to
         ' UInt32 here.
-        key = FsiSetKey(btn.Tag)
+        FsiSetKey(btn.Tag)
 
     End Sub
 
@@ -465,7 +461,6 @@ Public Class Form_Monitor
     End Function
     Private Function ComUsb_Port() As Boolean
         Dim rtnchk As Integer
-        Dim entry As Integer
 
         'Windowsサービスをset.
         Dim mos As New System.Management.ManagementClass("Win32_SerialPort")
@@ -490,7 +485,7 @@ Public Class Form_Monitor
                     SerialPort1.Write(vbCr)
                     Thread.Sleep(500)
                     Dim rbuffer(Math.Max(80, SerialPort1.BytesToRead)) As Char
-                    entry = SerialPort1.Read(rbuffer, 0, Math.Min(SerialPort1.BytesToRead, rbuffer.Length))
+                    SerialPort1.Read(rbuffer, 0, Math.Min(SerialPort1.BytesToRead, rbuffer.Length))
 
                     Dim st As String = New String(rbuffer)               '[ 2 ]
                     rtnchk = st.IndexOf("SHELL>>")
@@ -502,7 +497,7 @@ Public Class Form_Monitor
                             Thread.Sleep(500)
                             SerialPort1.Write(vbCr)
                             Thread.Sleep(500)
-                            entry = SerialPort1.Read(rbuffer, 0, Math.Min(SerialPort1.BytesToRead, rbuffer.Length))
+                            SerialPort1.Read(rbuffer, 0, Math.Min(SerialPort1.BytesToRead, rbuffer.Length))
                             st = New String(rbuffer)               '[ 2 ]
                             rtnchk = st.IndexOf("SHELL>>")
                         End If
@@ -532,7 +527,6 @@ Public Class Form_Monitor
     End Function
     Private Function Sio_Port_Chk() As Boolean
         Dim ComNo As String
-        Dim fsi_flag As Integer
         Sio_Port_Chk = False
 
         For Each ComNo In My.Computer.Ports.SerialPortNames
@@ -557,7 +551,7 @@ Public Class Form_Monitor
         ' port is gone, it falls by one per pass and reaches 0 after three seconds.
         If 0 < Port_Live_Sec Then Port_Live_Sec = Port_Live_Sec - 1
 
-        fsi_flag = FsiGetVideoStatus()
+        FsiGetVideoStatus()
 
     End Function
     Private Sub ForStopwatch_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
