@@ -278,7 +278,7 @@ Public Class Form_Capture
 
         ' The read is tried up to three times and stops at the first positive length.
         For i = 1 To 3
-            Len_ = FsiGetPara(buff(0), 2300, 30720)
+            Len_ = FsiGetPara(buff(0), 2300, DATA_MAX_LEN)
             If Len_ > 0 Then
                 Exit For
             End If
@@ -374,7 +374,7 @@ Public Class Form_Capture
         For j = 1 To 3
             ' The picture address is offset by the picture number. For example, picture 5 is read
             ' at 2105.
-            Len_ = FsiGetPara(buff(0), 2100 + no, 30720)
+            Len_ = FsiGetPara(buff(0), 2100 + no, DATA_MAX_LEN)
             If Len_ > 0 Then
                 Exit For
             End If

@@ -726,7 +726,7 @@ Public Class Form_Install
         Dim temp_str As String
 
         request = WebRequest.Create(Serial_Dir)
-        request.Credentials = New NetworkCredential("anonymous", "anonymous")
+        request.Credentials = New NetworkCredential(NET_ID, NET_PASS)
 
         Try
             request.Method = WebRequestMethods.Ftp.ListDirectory
@@ -764,7 +764,7 @@ Public Class Form_Install
         com_Up_Ver_Get = ""
 
 
-        request.Credentials = New NetworkCredential("anonymous", "anonymous")
+        request.Credentials = New NetworkCredential(NET_ID, NET_PASS)
 
         Try
             request.Method = WebRequestMethods.Ftp.ListDirectory
@@ -800,7 +800,7 @@ Public Class Form_Install
         Try
             '<選択ファイルパスのContorolファイルのコピー>'
             Dim wc As New System.Net.WebClient()
-            wc.Credentials = New System.Net.NetworkCredential("anonymous", "anonymous")
+            wc.Credentials = New System.Net.NetworkCredential(NET_ID, NET_PASS)
             wc.DownloadFile(MfileName, SfileName)
         Catch ex As Exception
             WK_Result = False
