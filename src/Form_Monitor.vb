@@ -421,7 +421,7 @@ Public Class Form_Monitor
     End Function
     Private Function Com_Picture_init() As Boolean
         Dim ret As Boolean = False
-        If ComUsb_Port() = False Then               '[ UsbPort ]
+        If ComUsb_Port() = False Then
 
             MsgBox(Msg_Tbl(3) + vbCrLf + Msg_Tbl(4), vbOKOnly & vbExclamation, "Information")
         Else
@@ -472,7 +472,7 @@ Public Class Form_Monitor
 
                 ' Only ports whose WMI Caption contains this text are probed, and the first one
                 ' that shows the prompt is used.
-                If objmos.GetPropertyValue("Caption").ToString.Contains("PRINENO") Then        '[ 2 ]
+                If objmos.GetPropertyValue("Caption").ToString.Contains("PRINENO") Then
 
                     SerialPort1.PortName = objmos.GetPropertyValue("DeviceID").ToString
                     If ComUsb_Port_Open() = False Then
@@ -487,9 +487,9 @@ Public Class Form_Monitor
                     Dim rbuffer(Math.Max(80, SerialPort1.BytesToRead)) As Char
                     SerialPort1.Read(rbuffer, 0, Math.Min(SerialPort1.BytesToRead, rbuffer.Length))
 
-                    Dim st As String = New String(rbuffer)               '[ 2 ]
+                    Dim st As String = New String(rbuffer)
                     rtnchk = st.IndexOf("SHELL>>")
-                    If rtnchk < 0 Then                                   '[ 2 ]
+                    If rtnchk < 0 Then
                         If st.Contains("SE") Then                        ' login
                             SerialPort1.Write("C")
                             SerialPort1.Write("R")
@@ -498,7 +498,7 @@ Public Class Form_Monitor
                             SerialPort1.Write(vbCr)
                             Thread.Sleep(500)
                             SerialPort1.Read(rbuffer, 0, Math.Min(SerialPort1.BytesToRead, rbuffer.Length))
-                            st = New String(rbuffer)               '[ 2 ]
+                            st = New String(rbuffer)
                             rtnchk = st.IndexOf("SHELL>>")
                         End If
                     End If
